@@ -329,7 +329,7 @@ Partial Class Form1
         'OpenFileDialog1
         '
         Me.OpenFileDialog1.FileName = "OpenFileDialog1"
-        Me.OpenFileDialog1.Filter = """画像 ファイル (*.jpg)|*.jpg|すべてのファイル (*.*)|*.*"""
+        Me.OpenFileDialog1.Filter = "画像 ファイル (*.jpg)|*.jpg|すべてのファイル (*.*)|*.*"
         '
         'MenuStrip1
         '

@@ -139,6 +139,11 @@ Public Class Form1
     Private Sub ChangeState(ByVal state As System.Drawing.RotateFlipType)
         If IsNothing(m_image) Then Exit Sub
 
+        ' Under Mono (libgdiplus) RotateFlip on the drawn image can crash or leave it as it was;
+        ' on a clone it works, as in Rotate.
+        Dim drawn As Image = m_image
+        m_image = CType(drawn.Clone(), Image)
+        drawn.Dispose()
         m_image.RotateFlip(state)
         DrawImage()
     End Sub
@@ -405,6 +410,26 @@ Public Class Form1
         m_image.Dispose()
         m_image = image
         DrawImage()
+    End Sub
+
+    '#################################################################################
+    '　メソッド名	    ：PIC1_MouseDown
+    '　機能		        ：押した点をトリミング範囲の始点にします
+    '　パラメータ	    ：　sender - イベント発生源
+    '　　　　　　　　　：e - イベントデータ
+    '　戻り値		    ：なし
+    '#################################################################################
+    Private Sub PIC1_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PIC1.MouseDown
+        If m_trim Then
+            If Not IsNothing(PIC1.Image) Then
+                m_coord = e.Location
+                m_label = New Label
+                m_label.BackColor = Color.Transparent
+                m_label.BorderStyle = BorderStyle.FixedSingle
+                m_label.SetBounds(e.X, e.Y, 0, 0)
+                PIC1.Controls.Add(m_label)
+            End If
+        End If
     End Sub
 
     '#################################################################################
@@ -721,7 +746,7 @@ Public Class Form1
         ' last column and row reach the image's last ones. Pixels outside the loops, a one-pixel
         ' frame for a 3x3 kernel, are never set and stay transparent black. An image smaller than
         ' the kernel comes back fully transparent.
-        Dim n As Integer = Kernel.GetLength(0) \ 2 * 2
+        Dim n As Integer = (Kernel.GetLength(0) \ 2) * 2
         Dim R, G, B As Integer
         Dim dotX, dotY As Integer
         Dim l As Integer = Kernel.GetLength(0)
