@@ -21,8 +21,7 @@ Public Class JobTests
 
     <Fact>
     Sub OpenShowsTheChosenFileAtScaleOne()
-        Dim folder As String = NewPath("")
-        IO.Directory.CreateDirectory(folder)
+        Dim folder As String = IO.Path.GetDirectoryName(NewPath(""))
         Dim png As String = IO.Path.Combine(folder, "b.png")
         IO.File.Move(Picture(120, 90), png)
         IO.File.Move(Picture(60, 40, ext:=".jpg"), IO.Path.Combine(folder, "a.jpg"))

@@ -7,8 +7,14 @@ Imports System.Linq
 ''' the modal windows that a click opens.
 ''' </summary>
 Module TestSupport
+    ''' <summary>
+    ''' A file in a new folder of its own: Mono's file dialog can hang on Save while it still makes
+    ''' thumbnails of the pictures in the folder it shows.
+    ''' </summary>
     Function NewPath(ByVal ext As String) As String
-        Return IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ext)
+        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(folder)
+        Return IO.Path.Combine(folder, "picture" & ext)
     End Function
 
     ''' <summary>A w x h picture of one colour with a 10x10 yellow mark at (100, 80) when it fits.</summary>
@@ -49,7 +55,7 @@ Module TestSupport
                                Dim dialog As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(d) d.Modal)
                                If dialog Is Nothing Then Return
                                If queue.Count = 1 Then t.Stop()
-                               queue.Dequeue()(dialog)
+                               dialog.BeginInvoke(queue.Dequeue(), dialog)
                            End Sub
         t.Start()
     End Sub
