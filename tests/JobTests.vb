@@ -1,5 +1,3 @@
-Imports System.Linq
-
 ''' <summary>One test for each job of the program, through Form1 as the program builds it.</summary>
 Public Class JobTests
 

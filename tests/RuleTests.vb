@@ -1,5 +1,3 @@
-Imports System.Linq
-
 ''' <summary>The rules, branches and error paths that the jobs rest on.</summary>
 Public Class RuleTests
 
