@@ -184,11 +184,7 @@ Public Class JobTests
         Dim f As Form1 = Open(Picture(200, 100))
         Dim drawn As Integer = 0
         AddHandler f.PrintDocument1.PrintPage, Sub() drawn += 1
-        Dim pages As Integer = 0
-        Answer(Sub(d)
-                   pages = CType(d, PrintPreviewDialog).PrintPreviewControl.Rows
-                   d.Close()
-               End Sub)
+        Answer(Close(DialogResult.Cancel))
         f.TS3.PerformClick()
         Assert.True(drawn > 0)
     End Sub
