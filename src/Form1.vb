@@ -1048,7 +1048,9 @@ Public Class Form1
     '画面のプレビュー
     Private Sub TS3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TS3.Click
         PrintPreviewDialog1.Document = PrintDocument1
+        Dim controller = PrintDocument1.PrintController
         PrintPreviewDialog1.ShowDialog()
+        PrintDocument1.PrintController = controller
     End Sub
 
     '画面の印刷

@@ -192,6 +192,8 @@ Public Class JobTests
     <Fact>
     Sub PrintThePicture()
         Dim f As Form1 = Open(Picture(200, 100))
+        Answer(Close(DialogResult.Cancel))
+        f.TS3.PerformClick()
         Dim printed As Integer = PdfCount()
         Answer(Click("OK"))
         f.TS4.PerformClick()
