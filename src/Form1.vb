@@ -123,9 +123,13 @@ Public Class Form1
     '#################################################################################
     Public Sub InitializeImage()
         ' Reloading drops every edit: the scale goes back to 1 and m_image is reread from m_path.
+        ' m_image is a copy, so the file is not kept open and can be saved over.
         m_scale = 1
 
-        m_image = New Bitmap(m_path)
+        Dim source As New Bitmap(m_path)
+        If Not IsNothing(m_image) Then m_image.Dispose()
+        m_image = New Bitmap(source)
+        source.Dispose()
         DrawImage()
     End Sub
 #End Region
@@ -399,9 +403,9 @@ Public Class Form1
     '#################################################################################
     Private Sub TrimImage(ByVal rect As Rectangle)
         ' rect is in PIC1.Image pixels, at the current zoom, and the crop becomes the new m_image
-        ' at that size; DrawImage then scales it by m_scale again. Example at 1.2: a 120x120
-        ' selection gives a 120x120 m_image shown at 144x144. A zero width or height makes new
-        ' Bitmap throw ArgumentException.
+        ' at that size, shown at scale 1. Example at 1.2: a 120x120 selection gives a 120x120
+        ' m_image shown at 120x120. A zero width or height makes new Bitmap throw
+        ' ArgumentException.
         Dim image As New Bitmap(rect.Width, rect.Height)
         Dim g As Graphics = Graphics.FromImage(image)
         Dim boundary As New Rectangle(0, 0, rect.Width, rect.Height)
@@ -409,6 +413,7 @@ Public Class Form1
         g.Dispose()
         m_image.Dispose()
         m_image = image
+        m_scale = 1
         DrawImage()
     End Sub
 
@@ -563,6 +568,8 @@ Public Class Form1
             brush = New SolidBrush(Color.FromArgb(-Alpha, 0, 0, 0))
             graph.FillRectangle(brush, Source.GetBounds(GraphicsUnit.Pixel))
         End If
+        brush.Dispose()
+        graph.Dispose()
 
         Return result
 
@@ -580,7 +587,9 @@ Public Class Form1
         If IsNothing(PIC1.Image) Then Exit Sub
         ' The result replaces only PIC1.Image; m_image keeps its earlier state, and the next
         ' DrawImage redraws from m_image.
+        Dim source As Image = PIC1.Image
         PIC1.Image = Me.Brighten(PIC1.Image, 50)
+        source.Dispose()
         PIC1.Refresh()
     End Sub
 
@@ -593,7 +602,9 @@ Public Class Form1
     '#################################################################################
     Private Sub ToolStripButton2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton2.Click
         If IsNothing(PIC1.Image) Then Exit Sub
+        Dim source As Image = PIC1.Image
         PIC1.Image = Me.Brighten(PIC1.Image, -50)
+        source.Dispose()
         PIC1.Refresh()
     End Sub
 #End Region
@@ -638,6 +649,8 @@ Public Class Form1
         New Rectangle(New Point(), SourceImage.Size),
         0, 0, SourceImage.Width, SourceImage.Height,
         GraphicsUnit.Pixel, iat)
+        iat.Dispose()
+        g.Dispose()
         PIC1.Refresh()
 
     End Sub
@@ -673,6 +686,8 @@ Public Class Form1
         New Rectangle(New Point(), SourceImage.Size),
         0, 0, SourceImage.Width, SourceImage.Height,
         GraphicsUnit.Pixel, iat)
+        iat.Dispose()
+        g.Dispose()
         Return DestinationImage
     End Function
 
@@ -686,7 +701,9 @@ Public Class Form1
     Private Sub ToolStripButton4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton4.Click
         If IsNothing(PIC1.Image) Then Exit Sub
         Cursor = Cursors.WaitCursor
+        Dim source As Image = PIC1.Image
         PIC1.Image = Me.Monotone(PIC1.Image)
+        source.Dispose()
         Cursor = Cursors.Default
     End Sub
 #End Region
@@ -903,7 +920,8 @@ Public Class Form1
         Dim g As Graphics = Graphics.FromImage(bmp)
         Dim matrix As New System.Drawing.Drawing2D.Matrix()
         ' BackColor fills the corners the turned image does not cover.
-        g.FillRectangle(New SolidBrush(BackColor), bmp.GetBounds(GraphicsUnit.Pixel))
+        Dim brush As New SolidBrush(BackColor)
+        g.FillRectangle(brush, bmp.GetBounds(GraphicsUnit.Pixel))
         ' A clockwise turn about the origin moves the bottom-left corner to x = -H sin θ, so the
         ' shift by nMarginX keeps it inside. With the default prepend order the point is rotated
         ' first and shifted after; swapping these two calls would rotate the shift too.
@@ -911,6 +929,10 @@ Public Class Form1
         matrix.Rotate(Degree)
         g.Transform = matrix
         g.DrawImage(src, New Point(0, 0))
+        brush.Dispose()
+        matrix.Dispose()
+        g.Dispose()
+        src.Dispose()
 
         Return bmp
     End Function
@@ -944,9 +966,10 @@ Public Class Form1
         If Integer.TryParse(ToolStripTextBox1.Text, num) AndAlso num >= -360 AndAlso num <= 360 Then
             PIC1.Image = Rotate(PIC1.Image, num, Color.Black)
             m_image.Dispose()
-            ' m_image becomes a copy of the rotated display image at PIC1's size, and PIC1 is not
-            ' redrawn from it here.
+            ' m_image becomes a copy of the rotated display image at PIC1's size, so the scale goes
+            ' back to 1; PIC1 is not redrawn from it here.
             m_image = New Bitmap(PIC1.Image)
+            m_scale = 1
         Else
             MessageBox.Show("数字を入力してください。", "角度エラー")
             Exit Sub
@@ -994,33 +1017,37 @@ Public Class Form1
                 Dim buf As String = System.Text.Encoding.ASCII.GetString(pItem.Value)
                 'ヌル文字を取り除く
                 buf = buf.Trim(Chr(0))
-                ' ParseExact throws FormatException when the text does not match the EXIF form;
-                ' the text drawn is buf.
-                Dim dt As DateTime = DateTime.ParseExact(buf, "yyyy:MM:dd HH:mm:ss", Nothing)
+                ' Text that is no date in the EXIF form, such as 0000:00:00 00:00:00 from a camera
+                ' whose clock was never set, counts as no tag; the text drawn is buf.
+                Dim dt As DateTime
+                If Not DateTime.TryParseExact(buf, "yyyy:MM:dd HH:mm:ss", Nothing, Globalization.DateTimeStyles.None, dt) Then Exit For
                 Dim g As Graphics = System.Drawing.Graphics.FromImage(PIC1.Image)
-                ' Sizes come from m_image. The font height is 1/40 of its height, and the text
-                ' starts H/4 in from the right edge and 38.5/40 down. Example for 4000x3000: a 75
-                ' px font at (3250, 2887.5).
-                Dim fnt As Font = New Font("MS UI Gothic", CSng(m_image.Height / 40), FontStyle.Bold, GraphicsUnit.Pixel)
+                ' Sizes come from PIC1.Image, the picture drawn on. The font height is 1/40 of its
+                ' height, and the text starts H/4 in from the right edge and 38.5/40 down. Example
+                ' for 4000x3000: a 75 px font at (3250, 2887.5).
+                Dim fnt As Font = New Font("MS UI Gothic", CSng(PIC1.Image.Height / 40), FontStyle.Bold, GraphicsUnit.Pixel)
                 Dim brushRed As SolidBrush = New SolidBrush(Color.FromArgb(192, 192, 0, 0))
-                g.DrawString(buf, fnt, brushRed, CSng(m_image.Width - (m_image.Height / 4)), CSng(m_image.Height / 40 * 38.5))
+                g.DrawString(buf, fnt, brushRed, CSng(PIC1.Image.Width - (PIC1.Image.Height / 4)), CSng(PIC1.Image.Height / 40 * 38.5))
                 '資源破棄
                 brushRed.Dispose()
                 fnt.Dispose()
                 g.Dispose()
+                bmpImage.Dispose()
 
                 PIC1.Invalidate()
                 m_image.Dispose()
                 ' m_image is replaced by a copy of the stamped display image, so it takes PIC1's
-                ' size.
+                ' size and the scale goes back to 1.
                 m_image = New Bitmap(PIC1.Image)
+                m_scale = 1
 
                 Exit Sub
 
             End If
 
         Next
-        ' Reached only when no matching tag exists.
+        ' Reached when no matching tag, or no date in it, exists.
+        bmpImage.Dispose()
         MessageBox.Show("Exif情報がありません。", "日付エラー")
         Exit Sub
 
@@ -1055,12 +1082,14 @@ Public Class Form1
 
     '画面の印刷
     Private Sub TS4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TS4.Click
-        ' A new PrinterSettings is made each time, so earlier choices are not kept.
+        ' A new PrinterSettings is made each time, so earlier choices are not kept; OK gives the
+        ' chosen ones to PrintDocument1.
         PrintDialog1.PrinterSettings = New Printing.PrinterSettings
         PrintDialog1.AllowSelection = True
         Dim result = PrintDialog1.ShowDialog()
 
         If result = Windows.Forms.DialogResult.OK Then
+            PrintDocument1.PrinterSettings = PrintDialog1.PrinterSettings
             PrintDocument1.Print()
         End If
     End Sub
@@ -1085,8 +1114,9 @@ Public Class Form1
         PageSetupDialog1.PageSettings = New Printing.PageSettings
         Dim result = PageSetupDialog1.ShowDialog
 
-        ' OK prints at once.
+        ' OK prints at once, on the chosen page.
         If result = Windows.Forms.DialogResult.OK Then
+            PrintDocument1.DefaultPageSettings = PageSetupDialog1.PageSettings
             PrintDocument1.Print()
         End If
     End Sub

@@ -86,6 +86,11 @@ Public Class JobTests
         f.ToolStripButton7.PerformClick()
         Assert.Equal(New Size(400, 300), f.PIC1.Image.Size)
         Assert.True(IsYellow(f, 294, 214))
+        ' Turned while shrunk, the picture zooms on from the size shown.
+        f.tbSmaller.PerformClick()
+        f.ToolStripButton7.PerformClick()
+        f.tbLarger.PerformClick()
+        Assert.Equal(New Size(384, 288), f.PIC1.Image.Size)
     End Sub
 
     <Fact>
@@ -154,29 +159,51 @@ Public Class JobTests
         Assert.Equal(New Size(100, 80), f.PIC1.Image.Size)
         Assert.True(IsYellow(f, 65, 55))
         Assert.Empty(f.PIC1.Controls)
+        ' Cropped while zoomed, the picture is shown at the size selected.
+        f.tbReload.PerformClick()
+        f.tbLarger.PerformClick()
+        Drag(f, New Point(40, 30), New Point(140, 110))
+        Answer(Close(DialogResult.Yes))
+        Release(f, New Point(140, 110))
+        Assert.Equal(New Size(100, 80), f.PIC1.Image.Size)
     End Sub
 
     <Fact>
     Sub StampTheShootingDate()
         Dim f As Form1 = Open(PhotoTaken("2021:05:06 07:08:09"))
-        f.ToolStripButton10.PerformClick()
-        Dim red As Integer = 0
-        For x As Integer = 325 To 399
-            For y As Integer = 288 To 299
-                Dim c As Color = Shown(f).GetPixel(x, y)
-                If c.R > 150 AndAlso c.G < 100 AndAlso c.B < 100 Then red += 1
+        ' At scale 1 and after 縮小, the text lies in the lower right of the picture shown.
+        For Each shrunk As Boolean In {False, True}
+            If shrunk Then
+                f.tbReload.PerformClick()
+                f.tbSmaller.PerformClick()
+            End If
+            f.ToolStripButton10.PerformClick()
+            Dim red As Integer = 0
+            For x As Integer = Shown(f).Width * 13 \ 16 To Shown(f).Width - 1
+                For y As Integer = Shown(f).Height * 24 \ 25 To Shown(f).Height - 1
+                    Dim c As Color = Shown(f).GetPixel(x, y)
+                    If c.R > 150 AndAlso c.G < 100 AndAlso c.B < 100 Then red += 1
+                Next
             Next
+            Assert.True(red > 10)
         Next
-        Assert.True(red > 10)
+        f.tbLarger.PerformClick()
+        Assert.Equal(New Size(384, 288), f.PIC1.Image.Size)
     End Sub
 
     <Fact>
     Sub PageSetupThenPrint()
         Dim f As Form1 = Open(Picture(200, 100))
         Dim printed As Integer = PdfCount()
-        Answer(Click("OK"))
+        Dim landscape As Boolean
+        AddHandler f.PrintDocument1.PrintPage, Sub(s, e) landscape = e.PageSettings.Landscape
+        Answer(Sub(d)
+                   d.Controls.Find("radio_landscape", True).OfType(Of RadioButton).Single().Checked = True
+                   Click("OK")(d)
+               End Sub)
         f.TS6.PerformClick()
         WaitForPdf(printed + 1)
+        Assert.True(landscape)
     End Sub
 
     <Fact>
@@ -195,9 +222,15 @@ Public Class JobTests
         Answer(Close(DialogResult.Cancel))
         f.TS3.PerformClick()
         Dim printed As Integer = PdfCount()
-        Answer(Click("OK"))
+        Dim copies As Short
+        AddHandler f.PrintDocument1.PrintPage, Sub() copies = f.PrintDocument1.PrinterSettings.Copies
+        Answer(Sub(d)
+                   d.Controls.OfType(Of GroupBox).SelectMany(Function(g) g.Controls.OfType(Of NumericUpDown)).Single().Value = 2
+                   Click("OK")(d)
+               End Sub)
         f.TS4.PerformClick()
         WaitForPdf(printed + 1)
+        Assert.Equal(2S, copies)
     End Sub
 
     <Fact>

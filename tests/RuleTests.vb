@@ -127,11 +127,14 @@ Public Class RuleTests
 
     <Fact>
     Sub StampWithoutExifSaysSo()
-        Dim f As Form1 = Open(Picture(200, 100))
         Dim captions As New List(Of String)
-        Answer(Close(DialogResult.OK, captions))
-        f.ToolStripButton10.PerformClick()
-        Assert.Equal({"日付エラー"}, captions)
+        ' A PNG has no EXIF, and a camera whose clock was never set writes a date that is no date.
+        For Each path As String In {Picture(200, 100), PhotoTaken("0000:00:00 00:00:00")}
+            Dim f As Form1 = Open(path)
+            Answer(Close(DialogResult.OK, captions))
+            f.ToolStripButton10.PerformClick()
+        Next
+        Assert.Equal({"日付エラー", "日付エラー"}, captions)
     End Sub
 
     <Fact>
