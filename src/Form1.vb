@@ -877,8 +877,8 @@ Public Class Form1
 
     '#################################################################################
     '　メソッド名	    ：Rotate
-    '　機能		      ：時計回りに時計回りに任意の角度に回転
-    '　パラメータ	    :　Source - 時計回りに時計回りに任意の角度に回転する画像
+    '　機能		      ：時計回りに任意の角度に回転
+    '　パラメータ	    :　Source - 時計回りに任意の角度に回転する画像
     '　　　　　　　　  :　Degree - 回転する角度
     '　　　　　　　　  :　BackColor - 背景色
     '　戻り値		  　：Sourceを時計回りに任意の角度に回転した画像
@@ -897,14 +897,14 @@ Public Class Form1
         ' The clone keeps RotateFlip off the caller's image.
         Dim src As Image = CType(Source.Clone(), Image)
         '90°単位で回転し、余る分のみDegreeに格納
-        Select Case ((Degree \ 90) Mod 4) - 1
-            Case 0
+        Select Case (Degree \ 90) Mod 4
+            Case 1
                 src.RotateFlip(RotateFlipType.Rotate90FlipNone)
                 Degree = Degree Mod 90
-            Case 1
+            Case 2
                 src.RotateFlip(RotateFlipType.Rotate180FlipNone)
                 Degree = Degree Mod 90
-            Case 2
+            Case 3
                 src.RotateFlip(RotateFlipType.Rotate270FlipNone)
                 Degree = Degree Mod 90
         End Select
@@ -913,10 +913,10 @@ Public Class Form1
         Dim nMarginX As Single = CSng(src.Height * Math.Sin(ToRadian(Degree)))
         ' The bounding box of a W x H image turned by θ is W cos θ + H sin θ wide and H cos θ + W
         ' sin θ high. Example: 400x300 at 10° gives 446 x 365.
-        Dim witdh As Integer = CInt(src.Width * Math.Cos(ToRadian(Degree)) + nMarginX)
+        Dim width As Integer = CInt(src.Width * Math.Cos(ToRadian(Degree)) + nMarginX)
         Dim height As Integer = CInt(src.Height * Math.Cos(ToRadian(Degree)) + (src.Width * Math.Sin(ToRadian(Degree))))
 
-        Dim bmp As New Bitmap(witdh, height)
+        Dim bmp As New Bitmap(width, height)
         Dim g As Graphics = Graphics.FromImage(bmp)
         Dim matrix As New System.Drawing.Drawing2D.Matrix()
         ' BackColor fills the corners the turned image does not cover.
