@@ -944,9 +944,7 @@ Public Class Form1
     '　戻り値		  　：ラジアン値
     '#################################################################################
     Private Shared Function ToRadian(ByVal Degrees As Double) As Double
-        ' The same value as Math.PI.
-        Const Pi As Double = 3.1415926535897931
-        Return Pi / 180 * Degrees
+        Return Math.PI / 180 * Degrees
     End Function
 
     '#################################################################################
