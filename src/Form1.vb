@@ -850,8 +850,7 @@ Public Class Form1
     '　戻り値		    :　[0,255]の範囲の値
     '#################################################################################
     Private Function RGBRange(ByVal Value As Integer) As Integer
-        Dim result As Integer = Value
-        Select Case result
+        Select Case Value
             Case Is < 0
                 Return 0
             Case Is > &HFF
@@ -1005,8 +1004,7 @@ Public Class Form1
     Private Sub ToolStripButton10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton10.Click
         If IsNothing(PIC1.Image) Then Exit Sub
 
-        Dim fn As String = m_path
-        Dim bmpImage As Bitmap = New Bitmap(fn)
+        Dim bmpImage As Bitmap = New Bitmap(m_path)
         Dim pItem As PropertyItem
         ' 0x9003 is the EXIF DateTimeOriginal tag and type 2 is ASCII. It is read from the file at
         ' m_path, so edits and crops do not affect it.
