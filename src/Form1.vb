@@ -481,13 +481,11 @@ Public Class Form1
                 m_trimRect.Y = e.Y
 
                 ' Clamps the dragged corner to the displayed image.
-                If True Then
-                    '左上が x=0、y=0より小さい
-                    If e.X < 0 Then m_trimRect.X = 0
-                    If e.Y < 0 Then m_trimRect.Y = 0
-                    If e.X > PIC1.Image.Width Then m_trimRect.X = PIC1.Image.Width
-                    If e.Y > PIC1.Image.Height Then m_trimRect.Y = PIC1.Image.Height
-                End If
+                '左上が x=0、y=0より小さい
+                If e.X < 0 Then m_trimRect.X = 0
+                If e.Y < 0 Then m_trimRect.Y = 0
+                If e.X > PIC1.Image.Width Then m_trimRect.X = PIC1.Image.Width
+                If e.Y > PIC1.Image.Height Then m_trimRect.Y = PIC1.Image.Height
 
                 ' m_coord is the fixed corner of the drag. The size is the distance to it, and the
                 ' smaller coordinate becomes the top-left, so dragging up or left works. Example:
@@ -495,10 +493,8 @@ Public Class Form1
                 m_trimRect.Width = System.Math.Abs(m_trimRect.X - m_coord.X)
                 m_trimRect.Height = System.Math.Abs(m_trimRect.Y - m_coord.Y)
 
-                If True Then
-                    If m_trimRect.X > m_coord.X Then m_trimRect.X = m_coord.X
-                    If m_trimRect.Y > m_coord.Y Then m_trimRect.Y = m_coord.Y
-                End If
+                If m_trimRect.X > m_coord.X Then m_trimRect.X = m_coord.X
+                If m_trimRect.Y > m_coord.Y Then m_trimRect.Y = m_coord.Y
 
                 m_label.SetBounds(m_trimRect.X, m_trimRect.Y, m_trimRect.Width, m_trimRect.Height)
             End If
