@@ -284,21 +284,14 @@ Public Class Form1
             ' to BMP.
             If ext = ".jpg" Then
                 dlg.FilterIndex = 3
+            ElseIf ext = ".jpeg" Then
+                dlg.FilterIndex = 3
+            ElseIf ext = ".png" Then
+                dlg.FilterIndex = 5
+            ElseIf ext = ".gif" Then
+                dlg.FilterIndex = 6
             Else
-                If ext = ".jpeg" Then
-                    dlg.FilterIndex = 3
-                Else
-                    If ext = ".png" Then
-                        dlg.FilterIndex = 5
-                    Else
-                        If ext = ".gif" Then
-                            dlg.FilterIndex = 6
-                        Else
-                            dlg.FilterIndex = 1
-                        End If
-                    End If
-                End If
-
+                dlg.FilterIndex = 1
             End If
 
             If dlg.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then
@@ -453,23 +446,18 @@ Public Class Form1
                 If (e.X + PN1.AutoScrollPosition.X) > PN1.ClientSize.Width Then
                     m_scrollPos.X = (PN1.AutoScrollPosition.X - 1) * -1
                     bScroll = True
-                Else
-                    If (e.X + PN1.AutoScrollPosition.X) < 0 Then
-                        m_scrollPos.X = (PN1.AutoScrollPosition.X + 1) * -1
-                        bScroll = True
-                    End If
+                ElseIf (e.X + PN1.AutoScrollPosition.X) < 0 Then
+                    m_scrollPos.X = (PN1.AutoScrollPosition.X + 1) * -1
+                    bScroll = True
                 End If
 
                 '下端まで動かしたら
                 If (e.Y + PN1.AutoScrollPosition.Y) > PN1.ClientSize.Height Then
                     m_scrollPos.Y = (PN1.AutoScrollPosition.Y - 1) * -1
                     bScroll = True
-                Else
-                    If (e.Y + PN1.AutoScrollPosition.Y) < 0 Then
-
-                        m_scrollPos.Y = (PN1.AutoScrollPosition.Y + 1) * -1
-                        bScroll = True
-                    End If
+                ElseIf (e.Y + PN1.AutoScrollPosition.Y) < 0 Then
+                    m_scrollPos.Y = (PN1.AutoScrollPosition.Y + 1) * -1
+                    bScroll = True
                 End If
 
                 If bScroll Then
