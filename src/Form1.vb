@@ -75,12 +75,12 @@ Public Class Form1
         Cursor.Current = Cursors.WaitCursor
         ' m_image stays at source size and PIC1 gets a scaled copy. CInt rounds, e.g. 333 * 1.2 =
         ' 399.6 becomes 400.
-        Dim nImageScale As New RectangleF(0, 0, m_image.Width * m_scale, m_image.Height * m_scale)
-        Dim image As New Bitmap(CInt(nImageScale.Width), CInt(nImageScale.Height))
+        Dim scaledRect As New RectangleF(0, 0, m_image.Width * m_scale, m_image.Height * m_scale)
+        Dim image As New Bitmap(CInt(scaledRect.Width), CInt(scaledRect.Height))
         Dim g As Graphics = Graphics.FromImage(image)
         'Bicubic 法で補間を設定
         g.InterpolationMode = System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
-        g.DrawImage(m_image, nImageScale)
+        g.DrawImage(m_image, scaledRect)
         g.Dispose()
     
         With PIC1
