@@ -953,7 +953,6 @@ Public Class Form1
             m_scale = 1
         Else
             MessageBox.Show("数字を入力してください。", "角度エラー")
-            Exit Sub
         End If
     End Sub
 
@@ -1029,8 +1028,6 @@ Public Class Form1
         ' Reached when no matching tag, or no date in it, exists.
         bmpImage.Dispose()
         MessageBox.Show("Exif情報がありません。", "日付エラー")
-        Exit Sub
-
     End Sub
 
 
